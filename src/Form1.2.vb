@@ -474,7 +474,7 @@ Partial Public Class Form1
                 SplitContainer2.Panel2.BackgroundImage = My.Resources.titletop
                 My.Settings.Item("backimg") = "3"
             ElseIf My.Settings.Item("backimg") = "3" Then
-                SplitContainer2.Panel2.BackgroundImage = My.Resources.zxb_beltavo
+                SplitContainer2.Panel2.BackgroundImage = My.Resources.zxb_echsyscom
                 My.Settings.Item("backimg") = "4"
             ElseIf My.Settings.Item("backimg") = "4" Then
                 SplitContainer2.Panel2.BackgroundImage = My.Resources.blog

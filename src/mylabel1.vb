@@ -5,6 +5,18 @@ Public Class mylabel1
     Private draging As Boolean = False
     Private oldcolor As System.Drawing.Color
 
+    Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' MousePos2 is taken so that OnMouseMove's arithmetic gives the current Left and Top, and
+        ' DragRect holds the screen positions for which the label stays inside the parent.
+        Me.MousePos2 = New Point(MousePosition.X - Me.Parent.Left - Me.Left, MousePosition.Y - Me.Parent.Top - Me.Top)
+        Me.DragRect = New Rectangle(Me.Parent.Left + Me.MousePos2.X, Me.Parent.Top + Me.MousePos2.Y, _
+            Me.Parent.ClientSize.Width - Me.Width, Me.Parent.ClientSize.Height - Me.Height)
+        Me.oldcolor = Me.ForeColor
+        Me.ForeColor = System.Drawing.Color.Blue
+        Me.draging = True
+        MyBase.OnMouseDown(e)
+    End Sub
+
     Protected Overrides Sub OnMouseMove(ByVal e As System.Windows.Forms.MouseEventArgs)
         ' MousePosition is in screen coordinates. Outside DragRect the label pins to the parent's
         ' edge, and inside it follows the pointer less the grab offset MousePos2.
