@@ -185,10 +185,11 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the whole result text from every row on each addition. Cells 1 and 2 must hold
-    ''' non-Nothing values. Rows with "-" in cell 1 are left out.
+    ''' Rebuilds the whole result text from every row on each addition and each value set, since
+    ''' Mono adds a row before it sets its values; a row whose value is not set yet is passed over.
+    ''' Rows with "-" in cell 1 are left out.
     ''' </summary>
-    Private Sub DataGridView2_RowsAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles DataGridView2.RowsAdded
+    Private Sub DataGridView2_RowsAdded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView2.RowsAdded, DataGridView2.CellValueChanged
         Dim xs As String
         Dim zje As Integer
         Dim xj As Integer
@@ -196,6 +197,7 @@ Partial Public Class Form1
         xj = 0
         Dim ms As String = ""
         For i As Integer = 0 To Me.DataGridView2.Rows.Count - 1
+            If Me.DataGridView2.Rows(i).Cells(2).Value Is Nothing Then Continue For
             If (Me.DataGridView2.Rows(i).Cells(1).Value.ToString() <> "" And Me.DataGridView2.Rows(i).Cells(1).Value.ToString() <> "-") Then
                 If ms = "" Then
                     ms = "第" & Me.DataGridView2.Rows(i).Cells(1).Value.ToString() & "组：" & Me.DataGridView2.Rows(i).Cells(2).Value.ToString()

@@ -222,6 +222,7 @@ Partial Class Form1
         Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(132, 21)
         Me.TextBox8.TabIndex = 8
+        Me.TextBox8.Text = "2,3"
         '
         'Label2
         '

@@ -22,6 +22,26 @@ Module Ui
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
+    ''' <summary>A new Form1, shown as on a new install: default settings, and Timer3 and Timer5 have run.</summary>
+    Function ShowForm1(Optional ByVal launchesLeft As Integer = 15) As Form1
+        randselect.My.Settings.Reset()
+        randselect.My.Settings.cs = launchesLeft
+        Dim f As Form1 = randselect.My.Forms.Form1
+        f.Show()
+        WaitFor(Function() Not f.Timer3.Enabled And Not f.Timer5.Enabled)
+        Return f
+    End Function
+
+    ''' <summary>Pumps messages until done holds, for five seconds at most, and asserts it.</summary>
+    Sub WaitFor(ByVal done As Func(Of Boolean), Optional ByVal milliseconds As Integer = 5000)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        While Not done() And Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        End While
+        Assert.True(done())
+    End Sub
+
     ''' <summary>Runs action, closing each message box it shows with result; returns their texts, a line each.</summary>
     Function Answer(ByVal action As Action, Optional ByVal result As DialogResult = DialogResult.OK) As String
         Dim texts As String = ""
@@ -37,4 +57,33 @@ Module Ui
         timer.Dispose()
         Return texts
     End Function
+
+    ''' <summary>Calls a control's protected On-method, as the event it raises would.</summary>
+    Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>Presses a key on a form.</summary>
+    Sub Key(ByVal target As Form, ByVal c As Char)
+        Raise(target, "OnKeyPress", New KeyPressEventArgs(c))
+    End Sub
+
+    ''' <summary>Writes text to a new file and picks it in Button1's file dialog.</summary>
+    Sub Import(ByVal f As Form1, ByVal text As String)
+        Dim path As String = IO.Path.GetTempFileName()
+        File.WriteAllText(path, text)
+        Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f.OpenFileDialog1)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim fileName As ComboBox = field("fileNameComboBox")
+                                   If fileName.Visible Then
+                                       timer.Stop()
+                                       fileName.Text = path
+                                       CType(field("openSaveButton"), Button).PerformClick()
+                                   End If
+                               End Sub
+        timer.Start()
+        f.Button1.PerformClick()
+        timer.Dispose()
+    End Sub
 End Module
