@@ -1,7 +1,7 @@
 ' Stand-in for Excel (Microsoft.Office.Interop.Excel), which is a host program and is not rebuilt
 ' here. It holds only what Form1.Button8_Click calls. The sheet keeps the values written into its
 ' cells and, each time a cell is set, is written as text beside the program, in excel-sheet.txt:
-' a line a row, cells separated by tabs. Formatting is kept but not shown.
+' a line a row, cells separated by tabs. Formatting is taken and not shown.
 
 Public Enum XlHAlign
     xlHAlignCenter = -4108
@@ -9,7 +9,7 @@ Public Enum XlHAlign
 End Enum
 
 Public Class Application
-    Private ReadOnly sheet As New Dictionary(Of Point, String)
+    Private ReadOnly sheet As New Dictionary(Of Tuple(Of Integer, Integer), String)
 
     Public ReadOnly Property Application As Application
         Get
@@ -27,7 +27,7 @@ Public Class Application
         End Get
     End Property
 
-    ''' <summary>An address such as "a1:c1"; only its first cell is the anchor for Cells.</summary>
+    ''' <summary>An address such as "a1:c1", taken from its first cell.</summary>
     Public ReadOnly Property Range(ByVal address As String) As Range
         Get
             Dim first As String = Split(address, ":")(0).ToUpper()
@@ -41,29 +41,21 @@ Public Class Application
     End Property
 
     Friend Sub SetCell(ByVal row As Integer, ByVal col As Integer, ByVal value As String)
-        sheet(New Point(row, col)) = value
-        Dim lastRow As Integer = sheet.Keys.Max(Function(p) p.Row)
-        Dim lastCol As Integer = sheet.Keys.Max(Function(p) p.Col)
+        sheet(Tuple.Create(row, col)) = value
+        Dim lastRow As Integer = sheet.Keys.Max(Function(cell) cell.Item1)
+        Dim lastCol As Integer = sheet.Keys.Max(Function(cell) cell.Item2)
         Dim text As New System.Text.StringBuilder
         For r As Integer = 1 To lastRow
             Dim line(lastCol - 1) As String
             For c As Integer = 1 To lastCol
                 Dim v As String = Nothing
-                sheet.TryGetValue(New Point(r, c), v)
+                sheet.TryGetValue(Tuple.Create(r, c), v)
                 line(c - 1) = v
             Next
             text.AppendLine(String.Join(vbTab, line))
         Next
         System.IO.File.WriteAllText(System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "excel-sheet.txt"), text.ToString())
     End Sub
-
-    Private Structure Point
-        Public Row, Col As Integer
-        Public Sub New(ByVal row As Integer, ByVal col As Integer)
-            Me.Row = row
-            Me.Col = col
-        End Sub
-    End Structure
 End Class
 
 Public Class Workbooks
