@@ -20,18 +20,7 @@ Public Class Jobs
     <Fact>
     Sub Start()
         Dim shown As Object() = Nothing
-        Ui.Run(Sub()
-                   randselect.My.Settings.Reset()
-                   Dim timer As New Timer With {.Interval = 200, .Enabled = True}
-                   AddHandler timer.Tick, Sub()
-                                              Dim f As Form1 = Application.OpenForms.OfType(Of Form1).FirstOrDefault()
-                                              If f Is Nothing OrElse Not f.Visible OrElse f.Timer5.Enabled Then Exit Sub
-                                              timer.Stop()
-                                              shown = {f Is randselect.My.Forms.Form1, f.Label48.Visible, f.Label55.Text, f.TextBox22.Text.Length, f.SplitContainer2.Panel2.BackgroundImage IsNot Nothing}
-                                              f.Close()
-                                          End Sub
-                   randselect.My.Application.Run(New String() {})
-               End Sub)
+        Ui.Run(Sub() Ui.RunProgram(Sub(f) shown = {f Is randselect.My.Forms.Form1, f.Label48.Visible, f.Label55.Text, f.TextBox22.Text.Length, f.SplitContainer2.Panel2.BackgroundImage IsNot Nothing}))
         Assert.Equal(New Object() {True, True, "", 8, True}, shown)
     End Sub
 
@@ -211,23 +200,16 @@ Public Class Jobs
     <Fact>
     Sub BackgroundCycleIsSavedOnExit()
         Ui.Run(Sub()
-                   randselect.My.Settings.Reset()
                    ' My.Settings saves on the Shutdown of the first thread's My.Application it sees; this thread is new.
                    GetType(randselect.My.MySettings).GetField("addedHandler", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, False)
                    Dim seen As New List(Of String)
-                   Dim timer As New Timer With {.Interval = 200, .Enabled = True}
-                   AddHandler timer.Tick, Sub()
-                                              Dim f As Form1 = Application.OpenForms.OfType(Of Form1).FirstOrDefault()
-                                              If f Is Nothing OrElse Not f.Visible Then Exit Sub
-                                              timer.Stop()
-                                              For i As Integer = 1 To 5
-                                                  Dim before As Image = f.SplitContainer2.Panel2.BackgroundImage
-                                                  Ui.Raise(f.SplitContainer2, "OnDoubleClick", EventArgs.Empty)
-                                                  If f.SplitContainer2.Panel2.BackgroundImage IsNot before Then seen.Add(randselect.My.Settings.backimg)
-                                              Next
-                                              f.Close()
-                                          End Sub
-                   randselect.My.Application.Run(New String() {})
+                   Ui.RunProgram(Sub(f)
+                                     For i As Integer = 1 To 5
+                                         Dim before As Image = f.SplitContainer2.Panel2.BackgroundImage
+                                         Ui.Raise(f.SplitContainer2, "OnDoubleClick", EventArgs.Empty)
+                                         If f.SplitContainer2.Panel2.BackgroundImage IsNot before Then seen.Add(randselect.My.Settings.backimg)
+                                     Next
+                                 End Sub)
                    randselect.My.Settings.Reload()
                    Assert.Equal({"4", "1", "2", "3", "4"}, seen)
                    Assert.Equal("4", randselect.My.Settings.backimg)

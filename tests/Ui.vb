@@ -32,6 +32,20 @@ Module Ui
         Return f
     End Function
 
+    ''' <summary>Starts the program as its Main does, on new default settings; once Form1 has loaded, runs action on it and closes it.</summary>
+    Sub RunProgram(ByVal action As Action(Of Form1))
+        randselect.My.Settings.Reset()
+        Dim timer As New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form1 = Application.OpenForms.OfType(Of Form1).FirstOrDefault()
+                                   If f Is Nothing OrElse Not f.Visible OrElse f.Timer5.Enabled Then Exit Sub
+                                   timer.Stop()
+                                   action(f)
+                                   f.Close()
+                               End Sub
+        randselect.My.Application.Run(New String() {})
+    End Sub
+
     ''' <summary>Pumps messages until done holds, for five seconds at most, and asserts it.</summary>
     Sub WaitFor(ByVal done As Func(Of Boolean), Optional ByVal milliseconds As Integer = 5000)
         Dim until As Date = Now.AddMilliseconds(milliseconds)
