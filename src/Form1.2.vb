@@ -75,13 +75,13 @@ Partial Public Class Form1
                 End If
 
 
-                ' The copy is sized for exactly one removal, and every entry equal to the drawn
-                ' name is skipped. If none matches, the copy overruns mrystr and the Catch
-                ' discards the draw with no row added.
+                ' The copy is sized for exactly one removal, and only the first entry equal to the
+                ' drawn name is skipped (dbhcount < i after it). If none matches, the copy overruns
+                ' mrystr and the Catch shows the error with no row added.
                 ReDim mrystr(UBound(rystr) - 1)
                 selectrystr = Trim(Label5.Text)
                 For i = 0 To UBound(rystr)
-                    If selectrystr <> rystr(i) Then
+                    If dbhcount < i Or selectrystr <> rystr(i) Then
                         mrystr(dbhcount) = rystr(i)
                         dbhcount = dbhcount + 1
                     End If
@@ -116,7 +116,7 @@ Partial Public Class Form1
 
 
             Catch ex As Exception
-
+                MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "提示信息")
             End Try
 
         Else
@@ -198,7 +198,7 @@ Partial Public Class Form1
 
 
             Catch ex As Exception
-
+                MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "提示信息")
             End Try
 
         End If
@@ -293,8 +293,8 @@ Partial Public Class Form1
             nrstr = ""
             For i = 0 To DataGridView2.Rows.Count - 1
                 ' Rows marked "-" match neither branch, so they are neither listed nor counted. A
-                ' cell whose Value is Nothing throws here, and the Catch then skips both the
-                ' clipboard and the log.
+                ' cell whose Value is Nothing throws here, and the Catch then shows the error and
+                ' skips both the clipboard and the log.
                 If (DataGridView2.Rows(i).Cells(1).Value.ToString <> "") And (DataGridView2.Rows(i).Cells(1).Value.ToString <> "-") Then
                     If nrstr = "" Then
                         nrstr = "第" & DataGridView2.Rows(i).Cells(1).Value.ToString & "组：" & DataGridView2.Rows(i).Cells(2).Value.ToString
@@ -341,7 +341,7 @@ Partial Public Class Form1
             My.Computer.FileSystem.WriteAllText(logname, "[" & Now & "]" & clipstr1 & vbCrLf, True)
             MsgBox("数据已复制。", vbOKOnly + vbInformation, "提示信息")
         Catch ex As Exception
-
+            MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "提示信息")
         End Try
     End Sub
 
@@ -495,12 +495,12 @@ Partial Public Class Form1
             ' An empty size list leaves the grouping state as it was.
             If temp = "" Then Exit Sub
             ' Full-width commas and spaces both count as separators, and trailing commas are
-            ' dropped, so "2，3,," gives {"2","3"}. Consecutive separators leave empty entries, and
-            ' CInt on one throws inside the draw.
+            ' dropped, so "2，3,," gives {"2","3"}. The empty entries that consecutive separators
+            ' leave, as in "2, 3", are dropped too.
             temp = Replace(temp, "，", ",", 1, -1, CompareMethod.Text)
             temp = Replace(temp, " ", ",", 1, -1, CompareMethod.Text)
             temp = temp.TrimEnd(","c)
-            mytemp = Split(temp, ",")
+            mytemp = temp.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
 
             ReDim groupstr(UBound(mytemp))
             ' curgroup 0 with pregroup -1 makes the first draw open group 1.

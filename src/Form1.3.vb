@@ -4,8 +4,8 @@ Partial Public Class Form1
 	Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
 
 	Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox8.TextChanged
-		' Full-width commas and spaces both count as separators. Trailing commas are dropped so
-		' the list has no empty last entry.
+		' Full-width commas and spaces both count as separators. Empty entries, as between a comma
+		' and a space, are dropped.
 		If CheckBox3.Checked Then
 			Dim tempgroup As String
 			tempgroup = Trim(TextBox8.Text)
@@ -15,7 +15,7 @@ Partial Public Class Form1
 			tempgroup = Replace(tempgroup, " ", ",", 1, -1, CompareMethod.Text)
 			tempgroup = tempgroup.TrimEnd(",")
 			Dim arr() As String
-			arr = Split(tempgroup, ",")
+			arr = tempgroup.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
 			ReDim groupstr(UBound(arr))
 			curgroup = 0
 			pregroup = -1
@@ -39,11 +39,11 @@ Partial Public Class Form1
 	Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
 		Try
 			If CheckBox1.Checked Then
-				' Int((n + 1) * Rnd()) yields 0..n. For example, with n = 4, Rnd is in [0,1) times
-				' 5, giving 0..4.
-				Label5.Text = rystr(Int((countxm1 + 1) * Rnd()))
+				' Int(n * Rnd()) yields 0..n-1, an index into the n entries left. For example, with
+				' n = 4, Rnd is in [0,1) times 4, giving 0..3.
+				Label5.Text = rystr(Int(countxm1 * Rnd()))
 			Else
-				Label5.Text = szarr(Int((countxm2 + 1) * Rnd()))
+				Label5.Text = szarr(Int(countxm2 * Rnd()))
 			End If
 			' Centres the label. A panel 400 wide and a label 120 wide give Left = 140.
 			Label5.Left = SplitContainer2.Panel2.Width / 2 - Label5.Width / 2
@@ -86,13 +86,14 @@ Partial Public Class Form1
 						Label9.Text = Label5.Text
 						Exit Sub
 					Else
-						' Keeps every entry not equal to the drawn name in an array one slot
-						' shorter. If a name appears twice, p overflows and the inner Catch drops
-						' this tick's record.
+						' Keeps every entry but the first one equal to the drawn name (j < i once it
+						' is skipped) in an array one slot shorter, so a name listed twice stays
+						' once. If the name is not found, p overflows and the inner Catch stops
+						' the draw with a message.
 						Dim p(UBound(rystr) - 1) As String
 						selectrystr = Trim(Label5.Text)
 						For i As Integer = 0 To UBound(rystr)
-							If Not selectrystr = rystr(i) Then
+							If j < i Or Not selectrystr = rystr(i) Then
 								p(j) = rystr(i)
 								j = j + 1
 							End If
@@ -126,6 +127,8 @@ Partial Public Class Form1
 						End If
 					End If
 				Catch ex As Exception
+					Timer4.Enabled = False
+					MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "提示信息")
 				End Try
 			Else
 				Dim j As Integer = 0
@@ -200,6 +203,8 @@ Partial Public Class Form1
 						End If
 					End If
 				Catch ex As Exception
+					Timer4.Enabled = False
+					MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "提示信息")
 				End Try
 			End If
 			Label9.Text = Label5.Text

@@ -120,6 +120,7 @@ Partial Public Class Form1
                     ' Spaces are removed everywhere, including inside names.
                     tmpstrFilePath = Replace(tmpstrFilePath, " ", "")
                     tmpstrFilePath = Replace(tmpstrFilePath, vbCrLf, ",")
+                    tmpstrFilePath = Replace(tmpstrFilePath, vbLf, ",")
 
                     ' Dropping trailing commas keeps a final line break from adding an empty last
                     ' name.
@@ -141,6 +142,7 @@ Partial Public Class Form1
                         DataGridView1.Rows.Add(rystr(ii))
                     Next
                 End If
+                DataGridView1.ResumeLayout()
                 Button6.Focus()
             End If
         Catch ex As Exception
@@ -193,6 +195,8 @@ Partial Public Class Form1
         Timer1.Interval = 10
         Timer2.Interval = 3000
         Timer4.Interval = 5
+        ' Seeds Rnd from the clock, so each start draws a new sequence.
+        Randomize()
         ' Settings values "1" to "4" choose a background. Any other value keeps the image set at
         ' design time.
         If My.Settings("backimg") = "1" Then
@@ -297,7 +301,7 @@ Partial Public Class Form1
             DataGridView1.Rows.Clear()
             DataGridView1.Columns.Clear()
             DataGridView1.Refresh()
-
+            DataGridView1.ResumeLayout()
 
             DataGridView2.Rows.Clear()
             DataGridView2.Refresh()
@@ -333,12 +337,12 @@ Partial Public Class Form1
                 ' second-display reset below.
                 If tmpgroupstr = "" Then Exit Sub
                 ' Full-width commas and spaces both act as group separators, and each space
-                ' becomes its own comma.
+                ' becomes its own comma; the empty entries that leaves are dropped.
                 tmpgroupstr = Replace(tmpgroupstr, "，", ",", , , CompareMethod.Text)
                 tmpgroupstr = Replace(tmpgroupstr, " ", ",", , , CompareMethod.Text)
                 tmpgroupstr = tmpgroupstr.TrimEnd(",")
                 Dim tmpgroup() As String
-                tmpgroup = Split(tmpgroupstr, ",")
+                tmpgroup = tmpgroupstr.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
                 ReDim groupstr(UBound(tmpgroup))
                 curgroup = 0
                 ' In both modes pregroup starts one below curgroup.
@@ -356,7 +360,7 @@ Partial Public Class Form1
             Form2.Label1.Text = ""
             Form2.Label5.Text = "随机数"
         Catch ex As Exception
-
+            MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "提示信息")
         End Try
     End Sub
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
@@ -396,12 +400,12 @@ Partial Public Class Form1
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
             If CheckBox1.Checked = True Then
-                ' Rnd returns a value in [0,1), so Int((countxm1 + 1) * Rnd()) gives an index from
-                ' 0 to countxm1.
-                Label5.Text = rystr(Int((countxm1 + 1) * Rnd()))
+                ' Rnd returns a value in [0,1), so Int(countxm1 * Rnd()) gives an index from 0 to
+                ' countxm1 - 1, one of the names left.
+                Label5.Text = rystr(Int(countxm1 * Rnd()))
                 Form2.Label5.Text = Label5.Text
             Else
-                Label5.Text = szarr(Int((countxm2 + 1) * Rnd()))
+                Label5.Text = szarr(Int(countxm2 * Rnd()))
                 Form2.Label5.Text = Label5.Text
             End If
             Form2.Label5.Refresh()

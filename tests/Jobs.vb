@@ -30,6 +30,8 @@ Public Class Jobs
                    Dim f = Ui.ShowForm1()
                    Ui.Import(f, "张 三,李四，王五" & vbCrLf & "赵六" & vbCrLf)
                    Assert.Equal({"张三", "李四", "王五", "赵六"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("名称").Value.ToString()))
+                   Ui.Import(f, "甲" & vbLf & "乙" & vbLf)
+                   Assert.Equal({"甲", "乙"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("名称").Value.ToString()))
                End Sub)
     End Sub
 
@@ -88,6 +90,25 @@ Public Class Jobs
                    Assert.Equal({"甲", "乙", "丙", "丁"}.OrderBy(Function(v) v), Results(f, 2).OrderBy(Function(v) v))
                    Assert.Equal({"1", "2", "3", "4"}, Results(f, 0))
                End Sub)
+        ' A name listed twice is drawn twice, and never as a blank.
+        Ui.Run(Sub()
+                   Dim f = Ui.ShowForm1()
+                   Ui.Import(f, "甲,乙,甲")
+                   QuickDraw(f)
+                   Assert.Equal({"乙", "甲", "甲"}.OrderBy(Function(v) v), Results(f, 2).OrderBy(Function(v) v))
+               End Sub)
+        ' The same generator state before two starts still gives two orders.
+        Dim orders As New List(Of String)
+        For run As Integer = 1 To 2
+            Ui.Run(Sub()
+                       Rnd(-1)
+                       Dim f = Ui.ShowForm1()
+                       UseRange(f, "1", "20")
+                       QuickDraw(f)
+                       orders.Add(String.Join(",", Results(f, 2)))
+                   End Sub)
+        Next
+        Assert.NotEqual(orders(0), orders(1))
     End Sub
 
     <Fact>
@@ -97,6 +118,15 @@ Public Class Jobs
                    UseRange(f, "1", "6")
                    f.TextBox8.Text = "2,3"
                    f.CheckBox3.Checked = True
+                   QuickDraw(f)
+                   Assert.Equal({"1", "", "2", "", "", "-"}, Results(f, 1))
+               End Sub)
+        ' Sizes typed with a space after the comma.
+        Ui.Run(Sub()
+                   Dim f = Ui.ShowForm1()
+                   UseRange(f, "1", "6")
+                   f.CheckBox3.Checked = True
+                   f.TextBox8.Text = "2, 3"
                    QuickDraw(f)
                    Assert.Equal({"1", "", "2", "", "", "-"}, Results(f, 1))
                End Sub)
