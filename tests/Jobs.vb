@@ -85,17 +85,11 @@ Public Class Jobs
     Sub QuickDrawEmptiesThePool()
         Ui.Run(Sub()
                    Dim f = Ui.ShowForm1()
-                   Ui.Import(f, "甲,乙,丙,丁")
+                   ' A name listed twice is drawn twice, and never as a blank.
+                   Ui.Import(f, "甲,乙,丙,丁,甲")
                    QuickDraw(f)
-                   Assert.Equal({"甲", "乙", "丙", "丁"}.OrderBy(Function(v) v), Results(f, 2).OrderBy(Function(v) v))
-                   Assert.Equal({"1", "2", "3", "4"}, Results(f, 0))
-               End Sub)
-        ' A name listed twice is drawn twice, and never as a blank.
-        Ui.Run(Sub()
-                   Dim f = Ui.ShowForm1()
-                   Ui.Import(f, "甲,乙,甲")
-                   QuickDraw(f)
-                   Assert.Equal({"乙", "甲", "甲"}.OrderBy(Function(v) v), Results(f, 2).OrderBy(Function(v) v))
+                   Assert.Equal({"甲", "甲", "乙", "丙", "丁"}.OrderBy(Function(v) v), Results(f, 2).OrderBy(Function(v) v))
+                   Assert.Equal({"1", "2", "3", "4", "5"}, Results(f, 0))
                End Sub)
         ' The same generator state before two starts still gives two orders.
         Dim orders As New List(Of String)
@@ -118,15 +112,6 @@ Public Class Jobs
                    UseRange(f, "1", "6")
                    f.TextBox8.Text = "2,3"
                    f.CheckBox3.Checked = True
-                   QuickDraw(f)
-                   Assert.Equal({"1", "", "2", "", "", "-"}, Results(f, 1))
-               End Sub)
-        ' Sizes typed with a space after the comma.
-        Ui.Run(Sub()
-                   Dim f = Ui.ShowForm1()
-                   UseRange(f, "1", "6")
-                   f.CheckBox3.Checked = True
-                   f.TextBox8.Text = "2, 3"
                    QuickDraw(f)
                    Assert.Equal({"1", "", "2", "", "", "-"}, Results(f, 1))
                End Sub)

@@ -50,7 +50,7 @@ Public Class Rules
                    Dim f = Ui.ShowForm1()
                    Ui.Import(f, "a,b,c,d,e,f")
                    f.CheckBox3.Checked = True
-                   f.TextBox8.Text = "2，1 2"
+                   f.TextBox8.Text = "2， 1 2"
                    Jobs.QuickDraw(f)
                    Assert.Equal({"1", "", "2", "3", "", "-"}, Jobs.Results(f, 1))
                End Sub)
