@@ -16,13 +16,10 @@ Partial Public Class Form1
 			tempgroup = tempgroup.TrimEnd(",")
 			Dim arr() As String
 			arr = tempgroup.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
-			ReDim groupstr(UBound(arr))
 			curgroup = 0
 			pregroup = -1
 			curgroupgs = 0
 			groupstr = arr
-			arr = Nothing
-			tempgroup = Nothing
 		Else
 			curgroup = -1
 			' -1 and -2 never match, so the "group already opened" branch cannot run while
@@ -98,9 +95,7 @@ Partial Public Class Form1
 								j = j + 1
 							End If
 						Next
-						ReDim rystr(UBound(p))
 						rystr = p
-						p = Nothing
 						countxm1 = countxm1 - 1
 						TextBox1.Text = Trim(Str(CInt(Trim(TextBox1.Text)) + 1))
 						If curgroup = -1 Then
@@ -174,9 +169,7 @@ Partial Public Class Form1
 								j = j + 1
 							End If
 						Next
-						ReDim szarr(UBound(p))
 						szarr = p
-						p = Nothing
 						countxm2 = countxm2 - 1
 						TextBox1.Text = Trim(Str(CInt(Trim(TextBox1.Text)) + 1))
 						If curgroup = -1 Then

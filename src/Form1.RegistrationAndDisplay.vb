@@ -1,8 +1,3 @@
-Imports System.Threading
-Imports System.Math
-Imports System.Security.Cryptography
-Imports Excel = Microsoft.Office.Interop.Excel
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
@@ -190,11 +185,6 @@ Partial Public Class Form1
     ''' Rows with "-" in cell 1 are left out.
     ''' </summary>
     Private Sub DataGridView2_RowsAdded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView2.RowsAdded, DataGridView2.CellValueChanged
-        Dim xs As String
-        Dim zje As Integer
-        Dim xj As Integer
-        zje = 0
-        xj = 0
         Dim ms As String = ""
         For i As Integer = 0 To Me.DataGridView2.Rows.Count - 1
             If Me.DataGridView2.Rows(i).Cells(2).Value Is Nothing Then Continue For
@@ -204,7 +194,6 @@ Partial Public Class Form1
                 Else
                     ms = ms & vbCrLf & "第" & Me.DataGridView2.Rows(i).Cells(1).Value.ToString() & "组：" & Me.DataGridView2.Rows(i).Cells(2).Value.ToString()
                 End If
-                xj = xj + 1
             ElseIf Me.DataGridView2.Rows(i).Cells(1).Value.ToString() = "" Then
                 If ms = "" Then
                     ms = Me.DataGridView2.Rows(i).Cells(2).Value.ToString()
@@ -217,11 +206,8 @@ Partial Public Class Form1
                         ms = ms & "，" & Me.DataGridView2.Rows(i).Cells(2).Value.ToString()
                     End If
                 End If
-                xj = xj + 1
             End If
         Next
-
-        xs = Trim(Str(xj))
         Form2.Label1.Text = ms
     End Sub
 

@@ -23,7 +23,7 @@ Partial Public Class Form1
         End If
 
         If CheckBox1.Checked Then
-            Dim dbhcount As Integer = Nothing
+            Dim dbhcount As Integer
             Dim i As Integer
             Dim mrystr() As String
             Try
@@ -86,9 +86,7 @@ Partial Public Class Form1
                         dbhcount = dbhcount + 1
                     End If
                 Next
-                ReDim rystr(UBound(mrystr))
                 rystr = mrystr
-                mrystr = Nothing
                 countxm1 = countxm1 - 1
                 TextBox1.Text = Trim(Str(CInt(Trim(TextBox1.Text)) + 1))
 
@@ -121,7 +119,7 @@ Partial Public Class Form1
 
         Else
             Dim ssh() As Integer
-            Dim dbhcount As Integer = Nothing
+            Dim dbhcount As Integer
             Dim i As Integer
 
             Try
@@ -170,9 +168,7 @@ Partial Public Class Form1
                     End If
                 Next
 
-                ReDim szarr(UBound(ssh))
                 szarr = ssh
-                ssh = Nothing
                 countxm2 = countxm2 - 1
                 TextBox1.Text = Trim(Str(CInt(Trim(TextBox1.Text)) + 1))
                 If curgroup = -1 Then
@@ -283,12 +279,11 @@ Partial Public Class Form1
         Dim logname As String
         Dim clipstr1 As String
         Dim nrstr As String
-        Dim i, cfzt, xmcount As Integer
+        Dim i, xmcount As Integer
         Dim logexists As Boolean
         Dim direxists As Boolean
 
         Try
-            cfzt = 0
             xmcount = 0
             nrstr = ""
             For i = 0 To DataGridView2.Rows.Count - 1
@@ -353,12 +348,11 @@ Partial Public Class Form1
         Dim logname As String
         Dim clipstr1 As String
         Dim nrstr As String
-        Dim i, cfzt, xmcount As Integer
+        Dim i, xmcount As Integer
         Dim logexists As Boolean
         Dim direxists As Boolean
 
         Try
-            cfzt = 0
             xmcount = 0
             nrstr = ""
             For i = 0 To DataGridView2.Rows.Count - 1
@@ -502,14 +496,11 @@ Partial Public Class Form1
             temp = temp.TrimEnd(","c)
             mytemp = temp.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
 
-            ReDim groupstr(UBound(mytemp))
             ' curgroup 0 with pregroup -1 makes the first draw open group 1.
             curgroup = 0
             pregroup = -1
             curgroupgs = 0
             groupstr = mytemp
-            mytemp = Nothing
-            temp = Nothing
         Else
             ' curgroup -1 turns grouping off; pregroup -2 keeps it from ever matching curgroup.
             curgroup = -1

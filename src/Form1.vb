@@ -61,7 +61,7 @@ Partial Public Class Form1
                 DataGridView1.Columns.Clear()
 
                 DataGridView1.Refresh()
-                Dim realrowcount As Integer, i As Integer, j As Integer, k As Integer
+                Dim i As Integer, j As Integer
                 Dim tmpstrFilePath As String
                 countxm1 = 0
                 ' Only names ending in "xls" go through the spreadsheet reader. Every other file,
@@ -69,7 +69,6 @@ Partial Public Class Form1
                 If LCase(Microsoft.VisualBasic.Right(tmpFilePath, 3)) = "xls" Then
                     SheetName = "Sheet1"
                     DataGridView1.DataSource = GetExcelToDataTableBySheet(tmpFilePath, SheetName + "$")
-                    realrowcount = 0
                     FileNames = ""
                     Dim havememcolumn As Boolean
                     havememcolumn = False
@@ -111,7 +110,6 @@ Partial Public Class Form1
                         ' Day is at least 1.
                         If checkregday = Now.Year * 10000 + Now.Month * 100 + Now.Day And countxm1 = 20 Then Exit For
                     Next i
-                    ReDim rystr(countxm1)
                     rystr = Split(FileNames, ",")
                 Else '不是excel文件
                     ' Encoding.Default is the system ANSI code page.
@@ -132,11 +130,9 @@ Partial Public Class Form1
                     If checkregday = Now.Year * 10000 + Now.Month * 100 + Now.Day And UBound(rystrtemp) > 19 Then
                         ReDim Preserve rystrtemp(19)
                     End If
-                    ReDim rystr(UBound(rystrtemp))
                     rystr = rystrtemp
                     countxm1 = UBound(rystr) + 1
                     Dim ii As Integer
-                    ii = 0
                     DataGridView1.Columns.Add("名称", "名称")
                     For ii = 0 To countxm1 - 1
                         DataGridView1.Rows.Add(rystr(ii))
@@ -322,12 +318,10 @@ Partial Public Class Form1
                 ' Resetting countxm2 rebuilds the number range from the current bounds.
                 countxm2 = 0
                 ReDim szarr(Int(TextBox6.Text) - Int(TextBox5.Text))
-                If CheckBox1.Checked = False Then
-                    For i = Int(TextBox5.Text) To Int(TextBox6.Text)
-                        szarr(i - Int(TextBox5.Text)) = i
-                        countxm2 = countxm2 + 1
-                    Next
-                End If
+                For i = Int(TextBox5.Text) To Int(TextBox6.Text)
+                    szarr(i - Int(TextBox5.Text)) = i
+                    countxm2 = countxm2 + 1
+                Next
             End If
             Label5.Left = SplitContainer2.Panel2.Width / 2 - Label5.Width / 2
             If CheckBox3.Checked = True Then
@@ -343,14 +337,11 @@ Partial Public Class Form1
                 tmpgroupstr = tmpgroupstr.TrimEnd(",")
                 Dim tmpgroup() As String
                 tmpgroup = tmpgroupstr.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
-                ReDim groupstr(UBound(tmpgroup))
                 curgroup = 0
                 ' In both modes pregroup starts one below curgroup.
                 pregroup = -1
                 curgroupgs = 0
                 groupstr = tmpgroup
-                tmpgroup = Nothing
-                tmpgroupstr = Nothing
             Else
                 curgroup = -1
                 pregroup = -2

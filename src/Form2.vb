@@ -1,5 +1,3 @@
-Imports System.Math
-
 Public Class Form2
 
     Private Sub Form2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
