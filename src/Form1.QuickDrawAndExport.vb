@@ -285,10 +285,10 @@ Partial Public Class Form1
 					objpp.Range("a" & Trim(rownum + 6) & ":c" & Trim(rownum + 6)).Borders.LineStyle = 1
 				Next
 			Catch ex As Exception
-				MsgBox(ex.Message.ToString, 48, "提示信息")
+				MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "提示信息")
 			End Try
 		Else
-			MsgBox("随机数未产生！请按开始按钮生成。", 64, "提示信息")
+			MsgBox("随机数未产生！请按开始按钮生成。", MsgBoxStyle.Information, "提示信息")
 		End If
 	End Sub
 
@@ -336,7 +336,7 @@ Partial Public Class Form1
 			' Any clipboard failure is ignored without a message.
 			My.Computer.Clipboard.Clear()
 			My.Computer.Clipboard.SetText(TextBox22.Text)
-			MsgBox("机器码复制成功！" & vbCrLf & vbCrLf & "机器码：" & TextBox22.Text & vbCrLf & "请将此机器码提供给作者。", 64, "提示信息")
+			MsgBox("机器码复制成功！" & vbCrLf & vbCrLf & "机器码：" & TextBox22.Text & vbCrLf & "请将此机器码提供给作者。", MsgBoxStyle.Information, "提示信息")
 		Catch ex As Exception
 		End Try
 	End Sub

@@ -408,16 +408,16 @@ Partial Public Class Form1
 
     Private Sub focusmove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress, TextBox6.KeyPress, TextBox7.KeyPress, TextBox2.KeyPress, TextBox3.KeyPress, DateTimePicker1.KeyPress
         ' Enter moves to the next control in tab order, wrapping at the end.
-        If Microsoft.VisualBasic.Asc(e.KeyChar) = 13 Then Me.SelectNextControl(sender, True, True, True, False)
+        If Microsoft.VisualBasic.Asc(e.KeyChar) = Keys.Enter Then Me.SelectNextControl(sender, True, True, True, False)
     End Sub
 
     Private Sub autodo(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress '自动操作
         Me.Focus()
         ' Space stops the roll only while it is running; Enter triggers Button6 only after it has
         ' stopped.
-        If Timer1.Enabled And Button2.Enabled And Microsoft.VisualBasic.Asc(e.KeyChar) = 32 Then
+        If Timer1.Enabled And Button2.Enabled And Microsoft.VisualBasic.Asc(e.KeyChar) = Keys.Space Then
             Button2_Click(sender, New EventArgs)
-        ElseIf Not Timer1.Enabled And Not Button2.Enabled And Button6.Enabled And Microsoft.VisualBasic.Asc(e.KeyChar) = 13 Then
+        ElseIf Not Timer1.Enabled And Not Button2.Enabled And Button6.Enabled And Microsoft.VisualBasic.Asc(e.KeyChar) = Keys.Enter Then
             Button6_Click(sender, New EventArgs)
         End If
     End Sub

@@ -34,14 +34,14 @@ Public Class Form2
         Me.Focus()
         ' KeyPreview lets the form see keys even when a child control has focus. Space stops only
         ' a running draw. Enter starts one only when the draw is idle.
-        If Form1.Timer1.Enabled = True And Form1.Button2.Enabled = True And Asc(e.KeyChar) = 32 Then '定时器开始，停止按钮有效，按空格
+        If Form1.Timer1.Enabled = True And Form1.Button2.Enabled = True And Asc(e.KeyChar) = Keys.Space Then '定时器开始，停止按钮有效，按空格
             Form1.Button2_Click(sender, New EventArgs())
-        ElseIf Form1.Timer1.Enabled = False And Form1.Button2.Enabled = False And Form1.Button6.Enabled = True And Asc(e.KeyChar) = 13 Then '按回车
+        ElseIf Form1.Timer1.Enabled = False And Form1.Button2.Enabled = False And Form1.Button6.Enabled = True And Asc(e.KeyChar) = Keys.Enter Then '按回车
             Form1.Button6_Click(sender, New EventArgs())
         End If
 
         ' Esc returns to Form1 without stopping any draw timers.
-        If Asc(e.KeyChar) = 27 Then
+        If Asc(e.KeyChar) = Keys.Escape Then
             Form1.Visible = True
             Me.Hide()
         End If
