@@ -210,79 +210,79 @@ Partial Public Class Form1
 		If Not DataGridView2.Rows.Count = 0 Then
 			Try
 				' A failed log write is ignored so the export still runs.
-				writetologfile1(TextBox2.Text, DateTimePicker1.Text, TextBox3.Text, TextBox1.Text, TextBox7.Text)
+				writetologfilequietly(TextBox2.Text, DateTimePicker1.Text, TextBox3.Text, TextBox1.Text, TextBox7.Text)
 			Catch ex As Exception
 			End Try
 			Dim rownum As Integer
 			Dim columnnum As Integer
 			Try
-				Dim objpp As Excel.Application = New Excel.Application
-				objpp.Application.Workbooks.Add(True)
-				objpp.Visible = True
+				Dim excelapp As Excel.Application = New Excel.Application
+				excelapp.Application.Workbooks.Add(True)
+				excelapp.Visible = True
 				' An empty title falls back to a fixed heading.
 				If Trim(TextBox2.Text) = "" Then
-					objpp.Cells(1, 1) = "随机数产生结果"
+					excelapp.Cells(1, 1) = "随机数产生结果"
 				Else
-					objpp.Cells(1, 1) = Trim(TextBox2.Text)
+					excelapp.Cells(1, 1) = Trim(TextBox2.Text)
 				End If
-				objpp.Range("a1:c1").MergeCells = True
-				objpp.Range("a1:c1").Font.Bold = True
-				objpp.Range("a1:c1").Font.Size = 18
-				objpp.Range("a1:c1").HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
-				objpp.Range("a1:c1").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
-				objpp.Cells(2, 1) = "方案名称：" & Trim(TextBox2.Text)
-				objpp.Range("a2:c2").MergeCells = True
-				objpp.Range("a2:c2").Font.Bold = True
-				objpp.Range("a2:c2").Font.Size = 10
-				objpp.Range("a2:c2").HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-				objpp.Range("a2:c2").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
-				objpp.Cells(3, 1) = "地址：" & Trim(TextBox3.Text)
-				objpp.Range("a3:b3").MergeCells = True
-				objpp.Range("a3:b3").Font.Bold = True
-				objpp.Range("a3:b3").Font.Size = 10
-				objpp.Range("a3:b3").HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-				objpp.Range("a3:b3").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
-				objpp.Cells(3, 3) = "时间：" & Trim(DateTimePicker1.Text)
-				objpp.Cells(3, 3).MergeCells = True
-				objpp.Cells(3, 3).Font.Bold = True
-				objpp.Cells(3, 3).Font.Size = 10
-				objpp.Cells(3, 3).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-				objpp.Cells(3, 3).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
-				objpp.Cells(4, 1) = "备注：" & Trim(TextBox7.Text)
-				objpp.Range("a4:b4").MergeCells = True
-				objpp.Range("a4:b4").Font.Bold = True
-				objpp.Range("a4:b4").Font.Size = 10
-				objpp.Range("a4:b4").HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-				objpp.Range("a4:b4").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
-				objpp.Cells(4, 3) = "个数：" & Trim(TextBox1.Text)
-				objpp.Cells(4, 3).MergeCells = True
-				objpp.Cells(4, 3).Font.Bold = True
-				objpp.Cells(4, 3).Font.Size = 10
-				objpp.Cells(4, 3).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-				objpp.Cells(4, 3).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
+				excelapp.Range("a1:c1").MergeCells = True
+				excelapp.Range("a1:c1").Font.Bold = True
+				excelapp.Range("a1:c1").Font.Size = 18
+				excelapp.Range("a1:c1").HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+				excelapp.Range("a1:c1").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
+				excelapp.Cells(2, 1) = "方案名称：" & Trim(TextBox2.Text)
+				excelapp.Range("a2:c2").MergeCells = True
+				excelapp.Range("a2:c2").Font.Bold = True
+				excelapp.Range("a2:c2").Font.Size = 10
+				excelapp.Range("a2:c2").HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+				excelapp.Range("a2:c2").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
+				excelapp.Cells(3, 1) = "地址：" & Trim(TextBox3.Text)
+				excelapp.Range("a3:b3").MergeCells = True
+				excelapp.Range("a3:b3").Font.Bold = True
+				excelapp.Range("a3:b3").Font.Size = 10
+				excelapp.Range("a3:b3").HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+				excelapp.Range("a3:b3").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
+				excelapp.Cells(3, 3) = "时间：" & Trim(DateTimePicker1.Text)
+				excelapp.Cells(3, 3).MergeCells = True
+				excelapp.Cells(3, 3).Font.Bold = True
+				excelapp.Cells(3, 3).Font.Size = 10
+				excelapp.Cells(3, 3).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+				excelapp.Cells(3, 3).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
+				excelapp.Cells(4, 1) = "备注：" & Trim(TextBox7.Text)
+				excelapp.Range("a4:b4").MergeCells = True
+				excelapp.Range("a4:b4").Font.Bold = True
+				excelapp.Range("a4:b4").Font.Size = 10
+				excelapp.Range("a4:b4").HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+				excelapp.Range("a4:b4").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
+				excelapp.Cells(4, 3) = "个数：" & Trim(TextBox1.Text)
+				excelapp.Cells(4, 3).MergeCells = True
+				excelapp.Cells(4, 3).Font.Bold = True
+				excelapp.Cells(4, 3).Font.Size = 10
+				excelapp.Cells(4, 3).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+				excelapp.Cells(4, 3).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
 				' Excel cells are 1-based, so grid column 0 goes to sheet column 1.
 				For columnnum = 0 To DataGridView2.ColumnCount - 1
-					objpp.Cells(5, columnnum + 1) = DataGridView2.Columns(columnnum).HeaderText
+					excelapp.Cells(5, columnnum + 1) = DataGridView2.Columns(columnnum).HeaderText
 				Next
-				objpp.Range("a5:c5").Font.Bold = True
-				objpp.Range("a5:c5").Font.Size = 12
-				objpp.Range("a5:c5").HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
-				objpp.Range("a5:c5").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
-				objpp.Range("a5:c5").Borders.LineStyle = 1
+				excelapp.Range("a5:c5").Font.Bold = True
+				excelapp.Range("a5:c5").Font.Size = 12
+				excelapp.Range("a5:c5").HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+				excelapp.Range("a5:c5").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
+				excelapp.Range("a5:c5").Borders.LineStyle = 1
 				' Rows 1 to 4 hold the header block and row 5 holds column titles. Grid row 0
 				' therefore lands on sheet row 6.
 				For rownum = 0 To DataGridView2.RowCount - 1
 					For columnnum = 0 To DataGridView2.ColumnCount - 1
 						If DataGridView2(columnnum, rownum).Value Is DBNull.Value Then
-							objpp.Cells(rownum + 6, columnnum + 1) = ""
+							excelapp.Cells(rownum + 6, columnnum + 1) = ""
 						Else
-							objpp.Cells(rownum + 6, columnnum + 1) = DataGridView2(columnnum, rownum).Value.ToString
+							excelapp.Cells(rownum + 6, columnnum + 1) = DataGridView2(columnnum, rownum).Value.ToString
 						End If
 					Next
 					' Trim turns the row number into text for the address. Row 0 gives "a6:a6".
-					objpp.Range("a" & Trim(rownum + 6) & ":a" & Trim(rownum + 6)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
-					objpp.Range("a" & Trim(rownum + 6) & ":a" & Trim(rownum + 6)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
-					objpp.Range("a" & Trim(rownum + 6) & ":c" & Trim(rownum + 6)).Borders.LineStyle = 1
+					excelapp.Range("a" & Trim(rownum + 6) & ":a" & Trim(rownum + 6)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+					excelapp.Range("a" & Trim(rownum + 6) & ":a" & Trim(rownum + 6)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
+					excelapp.Range("a" & Trim(rownum + 6) & ":c" & Trim(rownum + 6)).Borders.LineStyle = 1
 				Next
 			Catch ex As Exception
 				MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "提示信息")

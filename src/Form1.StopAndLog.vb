@@ -23,9 +23,9 @@ Partial Public Class Form1
         End If
 
         If CheckBox1.Checked Then
-            Dim dbhcount As Integer
+            Dim keptcount As Integer
             Dim i As Integer
-            Dim mrystr() As String
+            Dim keptrystr() As String
             Try
                 ' An empty pool stops the automatic cycle and adds no row.
                 If countxm1 = 0 Then
@@ -76,17 +76,17 @@ Partial Public Class Form1
 
 
                 ' The copy is sized for exactly one removal, and only the first entry equal to the
-                ' drawn name is skipped (dbhcount < i after it). If none matches, the copy overruns
-                ' mrystr and the Catch shows the error with no row added.
-                ReDim mrystr(UBound(rystr) - 1)
+                ' drawn name is skipped (keptcount < i after it). If none matches, the copy overruns
+                ' keptrystr and the Catch shows the error with no row added.
+                ReDim keptrystr(UBound(rystr) - 1)
                 selectrystr = Trim(Label5.Text)
                 For i = 0 To UBound(rystr)
-                    If dbhcount < i Or selectrystr <> rystr(i) Then
-                        mrystr(dbhcount) = rystr(i)
-                        dbhcount = dbhcount + 1
+                    If keptcount < i Or selectrystr <> rystr(i) Then
+                        keptrystr(keptcount) = rystr(i)
+                        keptcount = keptcount + 1
                     End If
                 Next
-                rystr = mrystr
+                rystr = keptrystr
                 countxm1 = countxm1 - 1
                 TextBox1.Text = Trim(Str(CInt(Trim(TextBox1.Text)) + 1))
 
@@ -118,8 +118,8 @@ Partial Public Class Form1
             End Try
 
         Else
-            Dim ssh() As Integer
-            Dim dbhcount As Integer
+            Dim keptszarr() As Integer
+            Dim keptcount As Integer
             Dim i As Integer
 
             Try
@@ -159,16 +159,16 @@ Partial Public Class Form1
                 End If
 
                 ' Same removal as in name mode, comparing the drawn number as an Integer.
-                ReDim ssh(UBound(szarr) - 1)
+                ReDim keptszarr(UBound(szarr) - 1)
 
                 For i = 0 To UBound(szarr)
                     If CInt(Label5.Text) <> szarr(i) Then
-                        ssh(dbhcount) = szarr(i)
-                        dbhcount = dbhcount + 1
+                        keptszarr(keptcount) = szarr(i)
+                        keptcount = keptcount + 1
                     End If
                 Next
 
-                szarr = ssh
+                szarr = keptszarr
                 countxm2 = countxm2 - 1
                 TextBox1.Text = Trim(Str(CInt(Trim(TextBox1.Text)) + 1))
                 If curgroup = -1 Then
@@ -344,7 +344,7 @@ Partial Public Class Form1
     ''' Same summary, clipboard copy and log entry as writetologfile, without the confirmation
     ''' message.
     ''' </summary>
-    Public Sub writetologfile1(ByVal famc As String, ByVal fasj As String, ByVal fadz As String, ByVal fars As String, ByVal bz As String)
+    Public Sub writetologfilequietly(ByVal famc As String, ByVal fasj As String, ByVal fadz As String, ByVal fars As String, ByVal bz As String)
         Dim logname As String
         Dim clipstr1 As String
         Dim nrstr As String

@@ -62,7 +62,7 @@ Partial Public Class Form1
 
                 DataGridView1.Refresh()
                 Dim i As Integer, j As Integer
-                Dim tmpstrFilePath As String
+                Dim filetext As String
                 countxm1 = 0
                 ' Only names ending in "xls" go through the spreadsheet reader. Every other file,
                 ' including ".xlsx", is read as plain text.
@@ -113,18 +113,18 @@ Partial Public Class Form1
                     rystr = Split(FileNames, ",")
                 Else '不是excel文件
                     ' Encoding.Default is the system ANSI code page.
-                    tmpstrFilePath = My.Computer.FileSystem.ReadAllText(tmpFilePath, System.Text.Encoding.Default)
-                    tmpstrFilePath = Replace(tmpstrFilePath, "，", ",")
+                    filetext = My.Computer.FileSystem.ReadAllText(tmpFilePath, System.Text.Encoding.Default)
+                    filetext = Replace(filetext, "，", ",")
                     ' Spaces are removed everywhere, including inside names.
-                    tmpstrFilePath = Replace(tmpstrFilePath, " ", "")
-                    tmpstrFilePath = Replace(tmpstrFilePath, vbCrLf, ",")
-                    tmpstrFilePath = Replace(tmpstrFilePath, vbLf, ",")
+                    filetext = Replace(filetext, " ", "")
+                    filetext = Replace(filetext, vbCrLf, ",")
+                    filetext = Replace(filetext, vbLf, ",")
 
                     ' Dropping trailing commas keeps a final line break from adding an empty last
                     ' name.
-                    tmpstrFilePath = tmpstrFilePath.TrimEnd(",")
+                    filetext = filetext.TrimEnd(",")
                     Dim rystrtemp() As String
-                    rystrtemp = Split(tmpstrFilePath, ",")
+                    rystrtemp = Split(filetext, ",")
                     ' UBound above 19 means more than 20 entries. Shrinking to index 19 keeps the
                     ' first 20.
                     If checkregday = Now.Year * 10000 + Now.Month * 100 + Now.Day And UBound(rystrtemp) > 19 Then
@@ -154,15 +154,15 @@ Partial Public Class Form1
             Dim conn As New System.Data.OleDb.OleDbConnection(strConStr)
             conn.Open()
             '判断Sheet1是否存在
-            Dim isexitsheet1 As Boolean = False
+            Dim sheet1exists As Boolean = False
             ' Column 2 of the "tables" schema holds the sheet name. If no "Sheet1$" is found, the
             ' first table listed is used.
             For i As Integer = 0 To conn.GetSchema("tables").Rows.Count - 1
                 If conn.GetSchema("tables").Rows(i)(2).ToString() = "Sheet1$" Then
-                    isexitsheet1 = True
+                    sheet1exists = True
                 End If
             Next
-            If isexitsheet1 = False Then
+            If sheet1exists = False Then
                 SheetName = conn.GetSchema("tables").Rows(0)(2).ToString()
             End If
             Dim ds As New DataSet()
