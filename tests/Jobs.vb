@@ -1,4 +1,4 @@
-''' <summary>One test a job of ../shared/NOTES.md, driving the forms the program runs.</summary>
+''' <summary>One test for each thing a user does with the program, driving the forms it runs.</summary>
 Public Class Jobs
     Friend Shared Function Results(ByVal f As Form1, ByVal column As Integer) As String()
         Return f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(column).Value.ToString()).ToArray()

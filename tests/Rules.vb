@@ -1,4 +1,4 @@
-''' <summary>The rules and branches the jobs rest on.</summary>
+''' <summary>The rules and branches that the uses tested in Jobs rest on.</summary>
 Public Class Rules
     <Fact>
     Sub ImportTakesTheFirst20InTheTrial()
